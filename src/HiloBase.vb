@@ -622,7 +622,7 @@ Public MustInherit Class HiloBase
     ''' Obtiene la identificación del hilo actual para la identificación del proceso.
     ''' </summary>
     ''' <returns>Número de Hilo Actual</returns>
-    Public ReadOnly Property GetIdentificacionHilo As String
+    Public ReadOnly Property GetIdentificacionHilo As String Implements IHilosLanzador.GetIdentificacionHilo
         Get
             Try
                 If _objHiloInterno IsNot Nothing Then
@@ -671,7 +671,7 @@ Public MustInherit Class HiloBase
     Private _abortEnCurso As Boolean = False
 
     'Nos puede salir mal.
-    Public Sub Abort()
+    Public Sub Abort() Implements IHilosLanzador.Abort
 
         'Obtener la identificación del hilo actual para la identificación del proceso.
         If _objHiloInterno IsNot Nothing AndAlso Not _abortEnCurso Then

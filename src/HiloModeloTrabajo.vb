@@ -47,12 +47,12 @@ Public Class HiloModeloTrabajo
             OnRunWorkerCompleted(New System.ComponentModel.RunWorkerCompletedEventArgs(textoCorrecto, Nothing, False))
             Return
 
-        Catch ex As Security.SecurityException
+        Catch ex As System.Security.SecurityException
             Dim textoError As String = GetPrefijoLog(Util.Log.TipoLogE.Error) & GetIdentificacionHilo & "**SecurityException** - El llamador no dispone del permiso requerido. " & System.Environment.NewLine & ex.Message
             OnInformeParcial(textoError)
             ' The original exception is kept as the inner exception, and the run is flagged as
             ' cancelled.
-            OnRunWorkerCompleted(New System.ComponentModel.RunWorkerCompletedEventArgs(textoError, New Security.SecurityException(textoError, ex), True))
+            OnRunWorkerCompleted(New System.ComponentModel.RunWorkerCompletedEventArgs(textoError, New System.Security.SecurityException(textoError, ex), True))
             Return
 
         Catch ex As Threading.ThreadStateException

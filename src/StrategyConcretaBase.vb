@@ -24,6 +24,7 @@ Public MustInherit Class StrategyConcretaBase
     Private Shared getArrayByteAleatorioLock As Object = New Object
     Private Shared getArrayByteFijoLock As Object = New Object
     Private Shared getUnByteAleatorioLock As Object = New Object
+    Private Shared ReadOnly GeneradorAleatorio As RandomNumberGenerator = RandomNumberGenerator.Create()
 
     ''' <summary>
     ''' Incremented by the concrete methods. ControlFinalDelPorceso checks it against the
@@ -103,7 +104,7 @@ Public MustInherit Class StrategyConcretaBase
         End Get
     End Property
 
-    Public ReadOnly Property GetObjetoDatosFicheroCarpetaABorrar() As DatosFicheroCarpetaABorrar Implements IStrategySistemaBorrado.GetObjetoDatosFicheroCarpetaABorrar
+    Public ReadOnly Property GetObjetoDatosFicheroCarpetaABorrar() As DatosFicheroCarpetaABorrar Implements IStrategySistemaBorrado.GetObjetoDatosFicheroCarpetaABorrar, IDatosFicheroCarpetaABorrar.GetObjetoDatosFicheroCarpetaABorrar
 
         Get
             Return _objDatosFicheroCarpetaBorrar
@@ -782,7 +783,7 @@ Public MustInherit Class StrategyConcretaBase
             ' creo un Array de bytes que contenga el array a devolver de 4096 bytes
             Dim ByteArray4k As Byte() = New Byte(_CUATO_KB - 1) {}
             ' relleno el array con valores aleatorios
-            RandomNumberGenerator.Fill(ByteArray4k)
+            GeneradorAleatorio.GetBytes(ByteArray4k)
             If ByteArray4k.GetLength(0) <> _CUATO_KB Then
                 Throw New StrategyException(StrategyException.ComponerMensajeError(Nothing,
                                                                    SistemasDeBorrado.None,
@@ -909,9 +910,10 @@ Public MustInherit Class StrategyConcretaBase
     Protected Shared Function GetUnByteAleatorio() As Byte
         Try
             SyncLock getUnByteAleatorioLock
-                ' The upper bound of GetInt32 is exclusive, so the value is 0 to 255 and
-                ' Convert.ToByte cannot overflow.
-                Return Convert.ToByte(RandomNumberGenerator.GetInt32(0, 256))
+                ' Un byte del generador criptografico: un valor de 0 a 255.
+                Dim unByte(0) As Byte
+                GeneradorAleatorio.GetBytes(unByte)
+                Return unByte(0)
 
             End SyncLock
         Catch ex As Exception

@@ -9,7 +9,6 @@ Imports System.IO
 ''' Nombre adecuado a la nueva visión más abstracta de las clases
 '''</summary>
 Public Class StrategyContexto
-    Implements IStrategySistemaBorrado
     Implements IStrategyVerInformacion
     Implements IDatosFicheroCarpetaABorrar
     Implements IDisposable
@@ -103,7 +102,7 @@ Public Class StrategyContexto
     ''' <summary>
     ''' Calls through the interface also go through the method choice, not straight to a strategy.
     ''' </summary>
-    Sub EjecutarBorrado() Implements IStrategySistemaBorrado.EjecutarBorrado
+    Sub EjecutarBorrado()
         HacerTrabajoBorrarSeguro()
     End Sub
 
@@ -113,7 +112,7 @@ Public Class StrategyContexto
     ''' </summary>
     Private _interfazSistemaBorrado As IStrategySistemaBorrado = Nothing
 
-    Property ObjInterfazSistemaBorrado As IStrategySistemaBorrado Implements IStrategySistemaBorrado.ObjInterfazSistemaBorrado
+    Property ObjInterfazSistemaBorrado As IStrategySistemaBorrado
         Get
             Return _interfazSistemaBorrado
         End Get
@@ -126,7 +125,7 @@ Public Class StrategyContexto
     ''' Before HacerTrabajoBorrarSeguro has run, the strategy is Nothing and this call throws
     ''' NullReferenceException.
     ''' </summary>
-    Public Function GetObjInformesLog() As LogSencillo Implements IStrategySistemaBorrado.GetObjInformesLog
+    Public Function GetObjInformesLog() As LogSencillo Implements IStrategyVerInformacion.GetObjInformesLog
         Return ObjInterfazSistemaBorrado.GetObjInformesLog()
     End Function
 

@@ -12,9 +12,9 @@ Namespace Util.Fechas
 Public Class Iso8601Intervalo
     Implements IDisposable
     Implements IIso8601Intervalo
-    Public Event InicioChanged As EventHandler(Of EventArgs) Implements IIso8601Intervalo.InicioChanged
+    Public Event InicioChanged As EventHandler(Of EventArgs)
 
-    Public Event FinalizacionChanged As EventHandler(Of EventArgs) Implements IIso8601Intervalo.FinalizacionChanged
+    Public Event FinalizacionChanged As EventHandler(Of EventArgs)
 
     ''' <summary>
     ''' Both ends hold the current UTC time but neither counts as set, so IsEmpty stays true until a
@@ -94,7 +94,7 @@ Public Class Iso8601Intervalo
     End Sub
     Private _fechaStartProceso As DateTime = DateTime.UtcNow
     Private _hasInicio As Boolean = False
-    Public ReadOnly Property HasInicio As Boolean Implements IIso8601Intervalo.HasInicio
+    Public ReadOnly Property HasInicio As Boolean
         Get
             Return _hasInicio
         End Get
@@ -130,7 +130,7 @@ Public Class Iso8601Intervalo
     Private _fechaStopProceso As DateTime = DateTime.UtcNow
     Private _hasFinalizacion As Boolean = False
 
-    Public ReadOnly Property HasFinalizacion As Boolean Implements IIso8601Intervalo.HasFinalizacion
+    Public ReadOnly Property HasFinalizacion As Boolean
         Get
             Return _hasFinalizacion
         End Get
@@ -220,19 +220,19 @@ Public Class Iso8601Intervalo
     ''' Needs both ends set; an instance from the parameterless constructor reports False here and
     ''' in IsIntervalo.
     ''' </summary>
-    Public ReadOnly Property IsZeroIntervalo As Boolean Implements IIso8601Intervalo.IsZeroIntervalo
+    Public ReadOnly Property IsZeroIntervalo As Boolean
         Get
             Dim cero As Boolean = False
             If HasInicio AndAlso HasFinalizacion AndAlso FechaInicioIntervaloUtc = FechaFinalIntervaloUtc Then cero = True
             Return cero
         End Get
     End Property
-    Public ReadOnly Property IsEmpty As Boolean Implements IIso8601Intervalo.IsEmpty
+    Public ReadOnly Property IsEmpty As Boolean
         Get
             Return If(Not HasInicio AndAlso Not HasFinalizacion, True, False)
         End Get
     End Property
-    Public ReadOnly Property IsIntervalo As Boolean Implements IIso8601Intervalo.IsIntervalo
+    Public ReadOnly Property IsIntervalo As Boolean
         Get
             Dim esIntervalo As Boolean = False
             If HasInicio AndAlso HasFinalizacion AndAlso FechaInicioIntervaloUtc <> FechaFinalIntervaloUtc Then esIntervalo = True
@@ -241,7 +241,7 @@ Public Class Iso8601Intervalo
     End Property
 
     Private _readOnly As Boolean = False
-    Public ReadOnly Property IsReadOnly As Boolean Implements IIso8601Intervalo.IsReadOnly
+    Public ReadOnly Property IsReadOnly As Boolean
         Get
             Return _readOnly
         End Get
@@ -249,12 +249,12 @@ Public Class Iso8601Intervalo
 
     Private _isFechaInicioUtc As Boolean = False
     Private _isFechaFinalizacionUtc As Boolean = False
-    Public ReadOnly Property IsFechaInicioUtc As Boolean Implements IIso8601Intervalo.IsFechaInicioUtc
+    Public ReadOnly Property IsFechaInicioUtc As Boolean
         Get
             Return _isFechaInicioUtc
         End Get
     End Property
-    Public ReadOnly Property IsFechaFinalizacionUtc As Boolean Implements IIso8601Intervalo.IsFechaFinalizacionUtc
+    Public ReadOnly Property IsFechaFinalizacionUtc As Boolean
         Get
             Return _isFechaFinalizacionUtc
         End Get
@@ -274,7 +274,7 @@ Public Class Iso8601Intervalo
         End If
         Return String.Format(System.Globalization.CultureInfo.CurrentCulture, "{0}.{1:00}:{2:00}", Duracion.Days, Duracion.Hours, Duracion.Minutes)
     End Function
-    Public Function WriteIntervaloIso8601ConMarcadores() As String Implements IIso8601Intervalo.WriteIntervaloIso8601ConMarcadores
+    Public Function WriteIntervaloIso8601ConMarcadores() As String
         Return WriteIntervaloIso8601ConMarcadores(Intervalo, True)
     End Function
 
@@ -362,7 +362,7 @@ Public Class Iso8601Intervalo
     ''' Each value is right-aligned to 26 characters; an extended date is 23 characters, or 24 with
     ''' Z, so the brackets line up across the rows.
     ''' </summary>
-    Public Function WriteInformeDuracionProceso() As String
+    Public Function WriteInformeDuracionProceso() As String Implements IIso8601Intervalo.WriteInformeDuracionProceso
         Dim cadena As String
 
         Using tw As New StringWriter(CultureInfo.CurrentCulture)
@@ -433,12 +433,12 @@ Public Class Iso8601Intervalo
     End Function
 
 #Region "DISPOSED"
-    Public Event Disposed As EventHandler(Of EventArgs) Implements IIso8601Intervalo.Disposed
+    Public Event Disposed As EventHandler(Of EventArgs)
     Protected Sub OnDisposed()
         RaiseEvent Disposed(Me, New EventArgs())
     End Sub
 
-    Public ReadOnly Property IsDisposed As Boolean Implements IIso8601Intervalo.IsDisposed
+    Public ReadOnly Property IsDisposed As Boolean
         Get
             Return _disposedValue
         End Get
@@ -459,7 +459,7 @@ Public Class Iso8601Intervalo
     End Sub
 
 
-    Public Sub Dispose() Implements IIso8601Intervalo.Dispose
+    Public Sub Dispose() Implements IDisposable.Dispose
         ' No cambie este código. Coloque el código de limpieza en el método Dispose(disposing As Boolean).
         Dispose(True)
         GC.SuppressFinalize(Me)
