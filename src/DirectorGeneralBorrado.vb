@@ -228,12 +228,12 @@ Imports BorradoSeguro2024.Util.Log
     ''' A cancelled file pass ends the whole run here, and no directory is deleted after a cancel.
     ''' </summary>
     Private Sub _objManejadorHilosBorradoFicheros_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles _objManejadorHilosBorradoFicheros.RunWorkerCompleted
-        Me.LogWriteLine(e.Result.ToString)
-
+        ' Result throws when the run was cancelled or failed, so it is read only after this check.
         If (e.Cancelled = True) Then
             RaiseEvent RunWorkerCompleted(sender, e)
             Exit Sub
         End If
+        Me.LogWriteLine(e.Result.ToString)
 
         RunBorradoDirectorios()
     End Sub

@@ -225,6 +225,9 @@ Public Class ManejadorLanzadorHilos
     ''' <remarks>Solo en este punto se elimina el objeto manejador de hilos </remarks>
     Protected Sub OnRunWorkerCompleted(result As Object, ex As Exception, cancelled As Boolean)
 
+        ' A run ends once, as BackgroundWorker's does: the late completions of jobs that were
+        ' aborted or cancelled find the run already closed.
+        If Not Me._isBusy Then Return
 
         ' DisposeHilosDeMatriz returns True once no slot holds a job. Application.DoEvents
         ' lets queued UI messages and handlers run while this waits, so code in this class can
@@ -476,7 +479,7 @@ Public Class ManejadorLanzadorHilos
 
             'Anulamos los hilos de la matriz
             Dim numeroHilo As Integer
-            For numeroHilo = Me._matrizHilos.GetLowerBound(0) To Me._matrizHilos.GetUpperBound(0) - 1
+            For numeroHilo = Me._matrizHilos.GetLowerBound(0) To Me._matrizHilos.GetUpperBound(0)
                 If Not Me._matrizHilos(numeroHilo) Is Nothing Then
                     If Me._matrizHilos(numeroHilo).IsAlive Then
                         Me._matrizHilos(numeroHilo).Abort()

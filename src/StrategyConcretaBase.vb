@@ -370,8 +370,8 @@ Public MustInherit Class StrategyConcretaBase
             lngAmpliacionBytesFichero = 0
             ' comprobamos que no tenga atributo readonly en caso de que tenga el Readonly Activado lo desactivamos temporalmente
 
-            If Not UtilFileSystemInfo.AttributesExist(objetoFileInfo, FileAttributes.Normal) Then
-                UtilFileSystemInfo.AttributesAdd(objetoFileInfo, FileAttributes.Normal)
+            If UtilFileSystemInfo.AttributesExist(objetoFileInfo, FileAttributes.ReadOnly) Then
+                UtilFileSystemInfo.AttributesDelete(objetoFileInfo, FileAttributes.ReadOnly)
             End If
             ' nos aseguramos que el fichero tiene un tamaño multiplo de 4K de esta forma cuando se escribe	el array seguro que no	NOS DEJAMOS conten-idos
             ' Hay un problema del tipo:
@@ -841,14 +841,14 @@ Public MustInherit Class StrategyConcretaBase
                         ByteArray4k(index2024 + 1) = list(1)
                         index2024 += 2
                     Loop
+                ' 4096 is not a multiple of 3, so the pattern is laid byte by byte and the last
+                ' byte of the block takes its first value.
                 Case 3
                     Dim index2024 = 0
-                    Do While (index2024 <= _CUATO_KB - 4)
-                        ByteArray4k(index2024) = list(0)
-                        ByteArray4k(index2024 + 1) = list(1)
-                        ByteArray4k(index2024 + 2) = list(2)
+                    Do While (index2024 <= _CUATO_KB - 1)
+                        ByteArray4k(index2024) = list(index2024 Mod 3)
 
-                        index2024 += 3
+                        index2024 += 1
                     Loop
                 ' 4096 is a multiple of 4, so the four-byte pattern repeats 1024 times and the
                 ' last write starts at index 4092.

@@ -1,6 +1,5 @@
 ''' <summary>
-''' Writes all ones, then the four bytes 0x27 0xFF 0xFF 0xFF, then a random array. It checks
-''' that random pass and removes the file.
+''' Four passes alternating 0x00 and 0xFF, then removal. There is no random pass and no check.
 ''' </summary>
 Public Class StrategyConcretaBitToggle
     Inherits StrategyConcretaBase
@@ -44,44 +43,40 @@ Public Class StrategyConcretaBitToggle
         LogWriteLine("'----------")
 
         LogWriteLine("'")
-        LogWrite("'Vuelta 01 - Escritura del valor [0xFFFF FFFF]")
-        If EscribeUnArrayEnFichero(GetArrayByteFijoUNOS()) = False Then
+        LogWrite("'Vuelta 01 - Escritura del valor [0x00]")
+        ' Starts with zeros. Each 0xFF pass follows a 0x00 pass, so every pass after the first
+        ' inverts every bit written by the one before.
+        If EscribeUnArrayEnFichero(GetArrayByteFijoCEROS()) = False Then
             LogWriteLine(" - (NO TERMINADA-----> HAY ERRORES)")
         Else
             LogWriteLine(" - Terminada Ok")
         End If
 
         SobreEscriturasRealizadas = 1
-        LogWrite("'Vuelta 02 - Escritura de un valor [ (0x27FF FFFF),      ]")
-        ' The bytes are passed in this order. Changing them changes what is written, and the
-        ' log text above no longer matches.
-        Dim arrayByteFijo As Byte() = GetArrayByteFijo(New Byte() {&H27, &HFF, &HFF, &HFF})
-        If EscribeUnArrayEnFichero(arrayByteFijo) = False Then
+        LogWrite("'Vuelta 02 - Escritura del valor [0xFF]")
+        If EscribeUnArrayEnFichero(GetArrayByteFijoUNOS()) = False Then
             LogWriteLine(" - (NO TERMINADA-----> HAY ERRORES)")
         Else
             LogWriteLine(" - Terminada Ok")
         End If
 
         SobreEscriturasRealizadas = 2
-        LogWrite("'Vuelta 03 - Escritura de un valor [Aleatorio] ")
-        ' Reassigning arrayByteFijo here means the check below tests the random pass, not the
-        ' fixed pattern.
-        arrayByteFijo = GetArrayByteAleatorio()
-        If EscribeUnArrayEnFichero(arrayByteFijo) = False Then
+        LogWrite("'Vuelta 03 - Escritura del valor [0x00]")
+        If EscribeUnArrayEnFichero(GetArrayByteFijoCEROS()) = False Then
             LogWriteLine(" - (NO TERMINADA-----> HAY ERRORES)")
         Else
             LogWriteLine(" - Terminada Ok")
         End If
 
         SobreEscriturasRealizadas = 3
-        LogWrite("'Vuelta 04 - Comprobacion de escritura  (100%) ")
-        If HayErroresCompruebaEscrituraEnFichero(arrayByteFijo) = True Then
+        LogWrite("'Vuelta 04 - Escritura del valor [0xFF]")
+        If EscribeUnArrayEnFichero(GetArrayByteFijoUNOS()) = False Then
             LogWriteLine(" - (NO TERMINADA-----> HAY ERRORES)")
         Else
             LogWriteLine(" - Terminada Ok")
         End If
 
-        ' Counts the check as the fourth pass before the file is removed.
+        ' 4 equals the four write passes.
         SobreEscriturasRealizadas = 4
         Call AccionBorradoRealDelFicheroDelDisco()
 

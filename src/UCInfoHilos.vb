@@ -12,7 +12,8 @@ Public Class UCInfoHilos
 
     Private Shared Function ConvertToInteger(texto As String) As Integer
         Dim valorNumerico As Integer = 0
-        If Integer.TryParse(texto, valorNumerico) Then
+        ' The text carries the thousands separator that ConvertToString writes.
+        If Integer.TryParse(texto, NumberStyles.AllowThousands, CultureInfo.CurrentCulture, valorNumerico) Then
             Return valorNumerico
         End If
         Return 0

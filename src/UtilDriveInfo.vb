@@ -351,6 +351,9 @@ Public Class UtilDriveInfo
         'Acondicionamos la unidad de disco
         _strUnidad = unidad.Trim.ToUpper(CultureInfo.CurrentCulture)
 
+        ' Where paths start at the root "/" (Mono on Linux) that root is the only drive.
+        If Path.GetPathRoot(_strUnidad) = "/" Then Return New DriveInfo("/")
+
         'Generamos los errores pertinentes
         If (_strUnidad Is Nothing) Then
             Throw New ArgumentNullException("unidad", "La letra de la unidad no puede ser Nothing.")
