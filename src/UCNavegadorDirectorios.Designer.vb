@@ -50,7 +50,7 @@ Partial Class UCNavegadorDirectorios
 		'
 		'ImageList1
 		'
-		Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+		Me.ImageList1.Images.AddStrip(New System.Drawing.Bitmap(8 * 16, 16))
 		Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
 		Me.ImageList1.Images.SetKeyName(0, "UnknownDrive.ico")
 		Me.ImageList1.Images.SetKeyName(1, "525_DiskDrive.ico")

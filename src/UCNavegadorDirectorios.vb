@@ -46,6 +46,7 @@ Public Class UCNavegadorDirectorios
             Try
                 .BeginUpdate()
                 .Nodes.Clear()          'Empezar desde normal
+                .PathSeparator = Path.DirectorySeparatorChar
                 Dim unidades As String() = Directory.GetLogicalDrives
                 'Caso raro de todo de todo no accesible los discos duros
                 If unidades Is Nothing OrElse unidades.Length = 0 Then
@@ -55,11 +56,13 @@ Public Class UCNavegadorDirectorios
 
                 Dim unidad As String
                 For Each unidad In unidades
+                    ' Mount points below the root "/" are reached from it.
+                    If Path.GetPathRoot(unidad) <> unidad Then Continue For
                     Dim ch As New DriveInfo(unidad)
 
-                    ' Drive "C:\" becomes node text "C:". Children are then reached through
-                    ' FullPath as "C:\Datos", using the tree's backslash separator.
-                    Dim tn As New TreeNode(unidad.Substring(0, 2))
+                    ' Drive "C:\" becomes node text "C:", and "/" stays "/". Children are then
+                    ' reached through FullPath as "C:\Datos", using the platform separator.
+                    Dim tn As New TreeNode(unidad.Substring(0, Math.Min(2, unidad.Length)))
                     ' The icon indexes match the ImageList keys set in the designer. Subfolder
                     ' nodes get no index, so they use the tree defaults 5 and 6 (closed and open
                     ' folder).
@@ -97,7 +100,7 @@ Public Class UCNavegadorDirectorios
         If tn Is Nothing Then Return
         Try
             Me.TreeViewCarpetas.BeginUpdate()
-            Dim dir As String = tn.FullPath
+            Dim dir As String = RutaDelNodo(tn)
             If String.IsNullOrEmpty(dir) Then Return
             ' Root nodes have FullPath "C:". Without the trailing separator, "C:" would mean the
             ' current directory of that drive rather than its root.
@@ -137,14 +140,14 @@ Public Class UCNavegadorDirectorios
 
             Me.ListBoxFicheros.BeginUpdate()
             Me.ListBoxFicheros.Items.Clear()
-            Dim infoDrive As New DriveInfo(tn.FullPath)
+            Dim infoDrive As New DriveInfo(Path.GetPathRoot(RutaDelNodo(tn)))
             If Not infoDrive.IsReady Then
                 ' This setter also clears _carpeta, so later clicks and file picks stop reporting
                 ' the previous folder.
                 Me.MensajeResultadoProblema = String.Format(CultureInfo.CurrentCulture, "La unidad [{0}] no esta disponible. El recurso [{1}] no esta accesible ", infoDrive.Name, tn.FullPath)
                 Return
             End If
-            Me._carpeta = New DirectoryInfo(tn.FullPath)
+            Me._carpeta = New DirectoryInfo(RutaDelNodo(tn))
             Dim fi As FileInfo
 
             For Each f As String In System.IO.Directory.GetFiles(Me._carpeta.FullName)
@@ -162,6 +165,15 @@ Public Class UCNavegadorDirectorios
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' The tree joins node texts with its separator, so below the root "/" a FullPath starts with
+    ''' "//", which Mono takes for a network path.
+    ''' </summary>
+    Private Shared Function RutaDelNodo(ByVal tn As TreeNode) As String
+        If tn.FullPath.StartsWith("//", StringComparison.Ordinal) Then Return tn.FullPath.Substring(1)
+        Return tn.FullPath
+    End Function
 
     Private Sub TreeViewCarpetas_BeforeSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeViewCarpetas.BeforeSelect
         ' Children must be loaded before Expand so the node has something to open. CargarFicheros
@@ -281,14 +293,16 @@ Public Class UCNavegadorDirectorios
             ' "C:\Datos\a.txt" splits into {"C:", "Datos", "a.txt"}. Empty entries are removed, so
             ' doubled separators are ignored. Only the platform separator splits.
             Dim directorios As String() = unDirectorioOFichero.Split(New Char() {dirSep}, StringSplitOptions.RemoveEmptyEntries)
-            Dim infoDrive As New DriveInfo(CStr(directorios(0)) + dirSep)
+            ' "/tmp/a.txt" has no drive name before its first separator: the root node "/" is it.
+            If unDirectorioOFichero.StartsWith(dirSep) Then directorios = New String() {dirSep}.Concat(directorios).ToArray()
+            Dim infoDrive As New DriveInfo(Path.GetPathRoot(unDirectorioOFichero))
             If Not infoDrive.IsReady Then
                 Me.MensajeResultadoProblema = String.Format(CultureInfo.CurrentCulture, "La unidad [{0}] no esta disponible. El recurso [{1}] no esta accesible ", (CStr(directorios(0)) + dirSep), unDirectorioOFichero)
                 Return
             End If
             Dim resultadoDirectoro As TipoRecursoE = GetTipoRecurso(unDirectorioOFichero)
 
-            If resultadoDirectoro = TipoRecursoE.NotExists Then
+            If resultadoDirectoro = TipoRecursoE.None Then
                 Me.MensajeResultadoProblema = String.Format(CultureInfo.CurrentCulture, "El recurso [{0}] no existe en el disco", unDirectorioOFichero)
                 Return
             End If
@@ -324,7 +338,8 @@ Public Class UCNavegadorDirectorios
             ' Starting from "C:\", Path.Combine gives "C:\Datos", which equals the FullPath of the
             ' child node "Datos".
             Dim rutineChK As String = directorios(0) + dirSep
-            For j As Integer = 1 To directorios.GetUpperBound(0)
+            ' A file's name is the last segment and has no node of its own.
+            For j As Integer = 1 To directorios.GetUpperBound(0) - If(resultadoDirectoro = TipoRecursoE.Archive, 1, 0)
                 rutineChK = Path.Combine(rutineChK, directorios(j))
                 enumerator = nuevoNivel.Nodes.GetEnumerator
                 While enumerator.MoveNext
