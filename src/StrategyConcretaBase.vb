@@ -910,7 +910,7 @@ Public MustInherit Class StrategyConcretaBase
     Protected Shared Function GetUnByteAleatorio() As Byte
         Try
             SyncLock getUnByteAleatorioLock
-                ' Un byte del generador criptografico: un valor de 0 a 255.
+                ' One byte from the cryptographic generator: a value from 0 to 255.
                 Dim unByte(0) As Byte
                 GeneradorAleatorio.GetBytes(unByte)
                 Return unByte(0)

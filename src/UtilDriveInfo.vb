@@ -82,8 +82,8 @@ Public Class UtilDriveInfo
 
         Try
             ' FullName is a String, so the String overload runs. It keeps only the first three
-            ' characters, so only drive-letter paths pass, and a drive not in GetDrives throws
-            ' ArgumentException.
+            ' characters, so only drive-letter paths (or paths from the root "/") pass, and a
+            ' drive not in GetDrives throws ArgumentException.
             _unidadDisco = ConvertToDriveInfo(fichero.FullName)
         Catch ex As Exception
             Throw
