@@ -14,9 +14,9 @@ Public Class FormMain
 
 #Region "Inicializar y finalizar"
     Private Sub FormMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' This turns off the cross-thread check for every control. Handlers of the director's
-        ' worker events can then write to UcInfoHilos1 without the debugger's invalid cross-thread
-        ' operation exception.
+        ' This turns off the cross-thread check for every control. It does not make a call from
+        ' another thread safe: the handlers of the director's events post their work to this
+        ' window's thread.
         Control.CheckForIllegalCrossThreadCalls = False
         Me.SiemprevisibleToolStripMenuItem.Checked = My.Settings.FormMain_TopMost
         Me.UcEscogeSistemaBorrado1.ZText = My.Settings.FormMain_SistemaBorrado
@@ -149,16 +149,30 @@ Public Class FormMain
 #Region "Evento asincronos: Actualizar informacion"
 
     Private Sub _objDirectorGeneralBorrado_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _objDirectorGeneralBorrado.DoWork
+        ' The director raises its events on the workers' threads. This handler and the two below
+        ' post the window's work to the window's own thread, and the worker does not wait for it.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of Object, System.ComponentModel.DoWorkEventArgs)(AddressOf _objDirectorGeneralBorrado_DoWork), sender, e)
+            Exit Sub
+        End If
         ' Inicializar datos
         Me.UcInfoHilos1.ZInicializar(_objDirectorGeneralBorrado.HilosIniciales, _objDirectorGeneralBorrado.SubprocesosIniciales)
         Me.AccionActualizaInformacion()
     End Sub
 
     Private Sub _objDirectorGeneralBorrado_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles _objDirectorGeneralBorrado.ProgressChanged
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of Object, System.ComponentModel.ProgressChangedEventArgs)(AddressOf _objDirectorGeneralBorrado_ProgressChanged), sender, e)
+            Exit Sub
+        End If
         Me.AccionActualizaInformacion()
     End Sub
 
     Private Sub _objDirectorGeneralBorrado_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles _objDirectorGeneralBorrado.RunWorkerCompleted
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of Object, System.ComponentModel.RunWorkerCompletedEventArgs)(AddressOf _objDirectorGeneralBorrado_RunWorkerCompleted), sender, e)
+            Exit Sub
+        End If
         Me.AccionFinDelProcesoBorrado()
         ' A cancelled run shows the error label. The director's own log is appended after the form
         ' has been reset.

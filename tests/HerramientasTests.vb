@@ -1,3 +1,4 @@
+Imports System.Threading
 Imports BorradoSeguro2024
 
 ''' <summary>
@@ -7,12 +8,20 @@ Imports BorradoSeguro2024
 Public Class HerramientasTests
 
     <Fact>
-    Public Sub VerLogLlevaAlBlocDeNotasElLogDeUnBorrado()
-        Dim fichero As String = Path.GetTempFileName()
-        File.WriteAllText(fichero, New String("x"c, 3000))
+    Public Sub VerLogLlevaAlBlocDeNotasElLogDelBorradoDeUnArbolHechoEnElHiloDeLaVentana()
+        Dim raiz As String = Path.Combine(Path.GetTempPath(), "VerLog_" & Guid.NewGuid().ToString("N"))
+        For Each carpeta In {"", "sub", Path.Combine("sub", "prof")}
+            Directory.CreateDirectory(Path.Combine(raiz, carpeta))
+            File.WriteAllText(Path.Combine(raiz, carpeta, "f.txt"), New String("x"c, 3000))
+        Next
+        Dim ventana As Integer = Thread.CurrentThread.ManagedThreadId
+        Dim fueraDeLaVentana As Integer = 0
         Using f As New FormMain()
             f.Show()
-            f.UcEscogeNombreFicheroCarpeta1.ZText = fichero
+            AddHandler f.LogChanged, Sub(s, e)
+                                         If Thread.CurrentThread.ManagedThreadId <> ventana Then Interlocked.Increment(fueraDeLaVentana)
+                                     End Sub
+            f.UcEscogeNombreFicheroCarpeta1.ZText = raiz
             f.UcEscogeSistemaBorrado1.ZText = SistemasDeBorrado.Zero_Write.ToString()
             Using New Dialogos(Sub(d)
                                    Dim confirmacion = DirectCast(d, FormComfirmacionBorradoDialog)
@@ -25,14 +34,16 @@ Public Class HerramientasTests
                     Application.DoEvents()
                 Loop
             End Using
-            Assert.False(File.Exists(fichero))
+            Assert.False(Directory.Exists(raiz))
+            Assert.False(f.UcInfoHilos1.LabelErrores.Visible)
+            Assert.Equal(0, fueraDeLaVentana)
 
-            Dim log As String = Programas.SalidaDe(Sub() f.VerLogDelPorcesoToolStripMenuItem.PerformClick(), "Proceso terminado")
+            Dim log As String = Programas.SalidaDe(Sub() f.VerLogDelPorcesoToolStripMenuItem.PerformClick(), "Proceso de borrado de directorios terminado")
 
             Assert.Contains("Proceso de borrado iniciado", log)
             Assert.Contains("Sistema de borrado .: Zero_Write", log)
             Assert.Contains("Operación Poner en cola los Hilos", log)
-            Assert.Contains("Proceso terminado", log)
+            Assert.Contains("Proceso de borrado de directorios terminado", log)
         End Using
     End Sub
 
