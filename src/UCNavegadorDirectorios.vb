@@ -140,14 +140,15 @@ Public Class UCNavegadorDirectorios
 
             Me.ListBoxFicheros.BeginUpdate()
             Me.ListBoxFicheros.Items.Clear()
-            Dim infoDrive As New DriveInfo(Path.GetPathRoot(RutaDelNodo(tn)))
+            Dim rutaCarpeta As String = RutaDelNodo(tn)
+            Dim infoDrive As New DriveInfo(Path.GetPathRoot(rutaCarpeta))
             If Not infoDrive.IsReady Then
                 ' This setter also clears _carpeta, so later clicks and file picks stop reporting
                 ' the previous folder.
                 Me.MensajeResultadoProblema = String.Format(CultureInfo.CurrentCulture, "La unidad [{0}] no esta disponible. El recurso [{1}] no esta accesible ", infoDrive.Name, tn.FullPath)
                 Return
             End If
-            Me._carpeta = New DirectoryInfo(RutaDelNodo(tn))
+            Me._carpeta = New DirectoryInfo(rutaCarpeta)
             Dim fi As FileInfo
 
             For Each f As String In System.IO.Directory.GetFiles(Me._carpeta.FullName)
