@@ -393,6 +393,7 @@ Imports BorradoSeguro2024.Util.Log
 
             ' Hacer el Dispose de la propiedad que implementa la interfaz IIso8601Intervalo
             InterfazIntervaloDispose()
+            InterfazLogSencilloDispose()
 
             OnDisposed()
         End If

@@ -12,8 +12,8 @@ Public Class FormUCEscogeSistemaBorradoDataTableDialog
     Private objDataSet As DataSet
 
     ''' <summary>
-    ''' Before Load the grid has no rows, so a value set through ZSistemaBorradoString only sticks
-    ''' here. Load then selects it in the grid.
+    ''' Before Load the grid has no rows, so a value set through ZSistemaBorradoString or
+    ''' ZSistemaBorrado only sticks here. Load then selects it in the grid.
     ''' </summary>
     Private _sistemaBorradoString As String = SistemasDeBorrado.None.ToString()
 
@@ -22,6 +22,8 @@ Public Class FormUCEscogeSistemaBorradoDataTableDialog
     End Sub
 
     Private Sub AccionBotonAceptar()
+        ' The row selected with the keyboard is read too, not only one clicked with the mouse.
+        ValorDataGridViewToSistemaBorradoString()
         DialogResult = DialogResult.OK
 
         Me.Close()
@@ -71,8 +73,8 @@ Public Class FormUCEscogeSistemaBorradoDataTableDialog
             ValorSistemaBorradoStringToDataGridView(_sistemaBorradoString)
 
         Catch ex As Exception
-            ' DefaultDesktopOnly shows the box on the default desktop, not owned by this form.
-            MessageBox.Show(ex.Message, "Problemilla", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, False)
+            ' The box is owned by this form, so it shows in front of the dialog.
+            MessageBox.Show(Me, ex.Message, "Problemilla", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -153,6 +155,8 @@ Public Class FormUCEscogeSistemaBorradoDataTableDialog
             Return RecuperarSistemaBorradoElegido()
         End Get
         Set(value As SistemasDeBorrado)
+            ' Stored as in ZSistemaBorradoString, so Load selects it when the grid is still empty.
+            _sistemaBorradoString = value.ToString()
             ' Iluminar el sistema de borrado elegido por defecto
             ' Iluminar el sistema de  borrado elegido
             RecorrerTablaParaIluminarOpcion(value)
@@ -215,8 +219,8 @@ Public Class FormUCEscogeSistemaBorradoDataTableDialog
 
 
     Private Sub DataGridView1_Click(sender As Object, e As EventArgs) Handles DataGridView1.Click
-        ' Only mouse clicks update _sistemaBorradoString. ZSistemaBorrado reads the grid selection
-        ' directly, so after keyboard navigation the two properties can differ.
+        ' Mouse clicks update _sistemaBorradoString and the description at once; a row reached
+        ' with the keyboard is read when the dialog is accepted.
         AccionLocalizaYCargaElSistemaSeleccionado()
     End Sub
 

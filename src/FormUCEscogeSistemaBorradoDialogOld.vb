@@ -99,10 +99,9 @@ Friend Class FormUCEscogeSistemaBorradoDialogOld
         EscribeAyuda(ListBoxSistemas.Text)
     End Sub
     Public Sub CargarValores(ficheroABorrar As IO.FileInfo)
-        ' Help text is written before the file is stored, so the duration reads "(desconocido)"
-        ' until the selection changes.
-        CargarValores()
+        ' The file is stored first, so the help text written by CargarValores has its duration.
         ZFicheroABorrar = ficheroABorrar
+        CargarValores()
     End Sub
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click

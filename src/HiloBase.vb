@@ -271,7 +271,7 @@ Public MustInherit Class HiloBase
     ''' <remarks>Indica si la tarea está o no completada</remarks>
     Public ReadOnly Property IsBusy As Boolean Implements IHilosLanzador.IsBusy
         Get
-            Return EstaLaTareaCompletada
+            Return Not EstaLaTareaCompletada
         End Get
     End Property
 #End Region
@@ -905,7 +905,7 @@ Public MustInherit Class HiloBase
     ' Si la operación asincrónica se realizó sincrónicamente: True ; de lo contrario, false.
     Public ReadOnly Property CompletedSynchronously As Boolean Implements IAsyncResult.CompletedSynchronously
         Get
-            Return _tareaHechaDeFormaAsicronaConUnHilo
+            Return Not _tareaHechaDeFormaAsicronaConUnHilo
         End Get
     End Property
 

@@ -80,7 +80,7 @@ Public Class HiloBorradoSeguroUnFichero
             strMensaje = strLog & New String("-"c, 40)
             strUltimaBarraMsg &= strMensaje & Environment.NewLine
 
-            strMensaje = strLog & "En la descarga del fichero [" & Me.FullName & "]"
+            strMensaje = strLog & "En el borrado del fichero [" & Me.FullName & "]"
             strUltimaBarraMsg &= strMensaje & Environment.NewLine
 
             strMensaje = strLog & ex.Message
@@ -88,7 +88,7 @@ Public Class HiloBorradoSeguroUnFichero
 
             strMensaje = strLog & New String("-"c, 40)
             strUltimaBarraMsg &= strMensaje
-            Me.OnRunWorkerCompleted(New RunWorkerCompletedEventArgs(strUltimaBarraMsg, New Net.WebException(strUltimaBarraMsg, ex), False))
+            Me.OnRunWorkerCompleted(New RunWorkerCompletedEventArgs(strUltimaBarraMsg, New StrategyIOException(strUltimaBarraMsg, ex), False))
         Catch ex As Exception
             Dim strLog As String = Me.GetPrefijoLog(Util.Log.TipoLogE.Error) & Me.GetIdentificacionHilo & "**Exception** - Error no esperado. " & Environment.NewLine & ex.Message
             Me.OnInformeParcial(strLog)

@@ -38,7 +38,7 @@ Public Class HiloModeloTrabajo
             If _objUri Is Nothing Then
                 Return
             End If
-            nombreArchivoRuta = _objRutaDescargas.FullName & _objUri.Segments(_objUri.Segments.GetUpperBound(0))
+            nombreArchivoRuta = IO.Path.Combine(_objRutaDescargas.FullName, _objUri.Segments(_objUri.Segments.GetUpperBound(0)))
             objWebClient = New WebClient()
             objWebClient.DownloadFile(_objUri, nombreArchivoRuta)
             Dim textoCorrecto As String = String.Empty

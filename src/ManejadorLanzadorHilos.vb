@@ -376,9 +376,9 @@ Public Class ManejadorLanzadorHilos
                 Me.OnRunWorkerCompleted(sender, ex, True)
             End Try
 
-            ' Refilling runs after every finished job, including after the run has been closed
-            ' above. By then the queue may be empty and the slots cleared.
-            Me.CargaMatrizConHilos()
+            ' Refilling runs after every finished job while the run is open. Once the run has
+            ' been closed, above or earlier, no queued job is started.
+            If Me._isBusy Then Me.CargaMatrizConHilos()
 
         End SyncLock
     End Sub
@@ -435,6 +435,7 @@ Public Class ManejadorLanzadorHilos
         End If
 
         Me._isBusy = True
+        Me._cancellationPending = False
 
         Me._estaLaTareaCompletada = False
 
@@ -517,8 +518,7 @@ Public Class ManejadorLanzadorHilos
         End If
 
 
-        ' Nothing in this class clears this flag, so it stays True for later runs on the same
-        ' instance.
+        ' Start clears this flag again, as BackgroundWorker does for a new run.
         Me._cancellationPending = True
 
         Me.Abort()

@@ -30,7 +30,6 @@ Public Class ProcesoBorradoDirectorios : Implements ILogSencillo, IIso8601Interv
          swInformeLocal.WriteLine(_logProceso.LogWriteLine("El proceso tratará ................... [" & _listaDirectoryInfo.Count & "] Directorios ", TipoLogE.Informacion))
          swInformeLocal.Write(_logProceso.LogWriteLine(New String("-"c, 70), TipoLogE.None))
          swInformeLocal.Flush()
-         LogWriteLine(swInformeLocal.ToString)
          RaiseEvent DoWork(Me, New DoWorkEventArgs(swInformeLocal.ToString))
       End Using
 
@@ -55,7 +54,6 @@ Public Class ProcesoBorradoDirectorios : Implements ILogSencillo, IIso8601Interv
          swInformeLocal.WriteLine(_logProceso.LogWriteLine(WriteInformeDuracionProceso, TipoLogE.Informacion))
          swInformeLocal.Write(_logProceso.LogWriteLine(New String("-"c, 70), TipoLogE.None))
          swInformeLocal.Flush()
-         LogWriteLine(swInformeLocal.ToString)
          ' The event's Result is the report text, not the result argument. On failure both Error
          ' and Cancelled are set, so listeners should read e.Error, because reading e.Result
          ' throws.

@@ -44,7 +44,7 @@ Public NotInheritable Class SistemasDeBorradoInfo
                     wSW.WriteLine(Descripcion(sistemaDeBorradoUsado))
                 Case SistemasDeBorrado.Zero_Write
                     wSW.WriteLine("Zero Write")
-                    wSW.WriteLine("Grado - 3.")
+                    wSW.WriteLine("Grado - 2.")
                     wSW.WriteLine("Nivel de seguridad - Bajo")
                     wSW.WriteLine("----------")
                     wSW.WriteLine(Descripcion(sistemaDeBorradoUsado))

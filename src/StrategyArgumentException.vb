@@ -8,7 +8,6 @@ Public Class StrategyArgumentException
 
     Public Sub New()
         MyBase.New(_MENSAJE_DEFECTO & Environment.NewLine)
-        Throw New ArgumentException
     End Sub
     Public Sub New(message As String)
         MyBase.New(_MENSAJE_DEFECTO & Environment.NewLine & message)

@@ -743,12 +743,15 @@ Public MustInherit Class StrategyConcretaBase
                     If ByteArrayUNOS Is Nothing Then
                         ' 255 sets every bit, giving the all-ones pattern.
                         byteNumero = 255
-                        ByteArrayUNOS = New Byte(_CUATO_KB - 1) {}
+                        ' Filled before it is shared, so a thread that skips the lock never gets
+                        ' it half filled.
+                        Dim arrayUnos As Byte() = New Byte(_CUATO_KB - 1) {}
                         index = 0
                         Do While index <= _CUATO_KB - 1
-                            ByteArrayUNOS(index) = byteNumero
+                            arrayUnos(index) = byteNumero
                             index = index + 1
                         Loop
+                        ByteArrayUNOS = arrayUnos
                         If ByteArrayUNOS.GetLength(0) <> _CUATO_KB Then
                             strMensajeExcepcion = String.Empty
                             Throw New StrategyException(StrategyException.ComponerMensajeError(Nothing,

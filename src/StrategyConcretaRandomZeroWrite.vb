@@ -32,10 +32,11 @@ Public Class StrategyConcretaRandomZeroWrite
 
         ' Only this strategy runs PasosPreviosEscrituraArray before its passes. When
         ' NumeroDeVecesQueSeEscribeElArray is zero afterwards, the file is removed here,
-        ' before the header is logged.
+        ' before the header is logged, and no pass runs.
         Call PasosPreviosEscrituraArray()
         If NumeroDeVecesQueSeEscribeElArray = 0 Then
             Call AccionBorradoRealDelFicheroDelDisco()
+            Return
         End If
 
         ' Reset after the preparation step, so the count covers only the passes below.

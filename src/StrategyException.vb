@@ -44,11 +44,11 @@ Public Class StrategyException
                         End If
                         strWriterMensaje.WriteLine("Atributos {0} ", fichero.Attributes.ToString())
                         strWriterMensaje.WriteLine(" ---Fechas ---- ")
-                        ' These are local times, not UTC. {0,20} right-aligns each one in 20
-                        ' characters.
-                        strWriterMensaje.WriteLine("Creación:        {0,20}  ", fichero.CreationTime.ToString("u", Globalization.CultureInfo.CurrentCulture))
-                        strWriterMensaje.WriteLine("Último acceso:   {0,20}  ", fichero.LastAccessTime.ToString("u", Globalization.CultureInfo.CurrentCulture))
-                        strWriterMensaje.WriteLine("Última escritura {0,20}  ", fichero.LastWriteTime.ToString("u", Globalization.CultureInfo.CurrentCulture))
+                        ' These are UTC times, as the Z of the "u" pattern says. {0,20}
+                        ' right-aligns each one in 20 characters.
+                        strWriterMensaje.WriteLine("Creación:        {0,20}  ", fichero.CreationTimeUtc.ToString("u", Globalization.CultureInfo.CurrentCulture))
+                        strWriterMensaje.WriteLine("Último acceso:   {0,20}  ", fichero.LastAccessTimeUtc.ToString("u", Globalization.CultureInfo.CurrentCulture))
+                        strWriterMensaje.WriteLine("Última escritura {0,20}  ", fichero.LastWriteTimeUtc.ToString("u", Globalization.CultureInfo.CurrentCulture))
 
                     End If
                     strWriterMensaje.WriteLine(" ---- ---- ")

@@ -11,7 +11,6 @@ Public Class StrategyNullReferenceException
 
     Public Sub New()
         MyBase.New(_MENSAJE_DEFECTO & Environment.NewLine)
-        Throw New ArgumentException
     End Sub
     Public Sub New(message As String)
         MyBase.New(_MENSAJE_DEFECTO & Environment.NewLine & message)

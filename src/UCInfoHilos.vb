@@ -160,7 +160,7 @@ Public Class UCInfoHilos
         If tiempo.TotalMinutes > 1 Then
             If tiempo.TotalMinutes > 59 Then
                 textoTiempo = String.Format(CultureInfo.CurrentCulture,
-                                            "Quedan aproximadamente  {0,1:0} hora(s) y {1,1:0} minutos", tiempo.Hours,
+                                            "Quedan aproximadamente  {0,1:0} hora(s) y {1,1:0} minutos", Math.Truncate(tiempo.TotalHours),
                                             tiempo.Minutes)
             Else
                 textoTiempo = String.Format(CultureInfo.CurrentCulture, "Quedan aproximadamente {0,1:0} minutos",

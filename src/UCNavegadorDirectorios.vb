@@ -141,6 +141,9 @@ Public Class UCNavegadorDirectorios
             Me.ListBoxFicheros.BeginUpdate()
             Me.ListBoxFicheros.Items.Clear()
             Dim rutaCarpeta As String = RutaDelNodo(tn)
+            ' As in AddNivelDirectorios, a root node "C:" gets its separator, or it would mean the
+            ' current directory of that drive.
+            If rutaCarpeta.Length = 2 AndAlso rutaCarpeta.EndsWith(":", StringComparison.OrdinalIgnoreCase) Then rutaCarpeta += Path.DirectorySeparatorChar
             Dim infoDrive As New DriveInfo(Path.GetPathRoot(rutaCarpeta))
             If Not infoDrive.IsReady Then
                 ' This setter also clears _carpeta, so later clicks and file picks stop reporting
@@ -343,6 +346,8 @@ Public Class UCNavegadorDirectorios
             For j As Integer = 1 To directorios.GetUpperBound(0) - If(resultadoDirectoro = TipoRecursoE.Archive, 1, 0)
                 rutineChK = Path.Combine(rutineChK, directorios(j))
                 enumerator = nuevoNivel.Nodes.GetEnumerator
+                ' Each level must find its own node; a level with no match leaves it False.
+                seEncuentraNivel = False
                 While enumerator.MoveNext
                     nuevoNivel = CType(enumerator.Current, TreeNode)
                     If nuevoNivel.FullPath.Equals(rutineChK, StringComparison.CurrentCultureIgnoreCase) Then

@@ -149,7 +149,9 @@ Friend Class UtilDirectoryInfo
     ''' <summary> Genera un string con la lista de los nombres de los directorios, contenidos en la propiedad SALIDA. 
     ''' <para>Los nombres van separados por retornos de carro ('vbCrLf')</para>  </summary>
     Public Function DirectoriosQueueToString() As String
-
+        If _queueDirectoryInfo Is Nothing Then
+            Return String.Empty
+        End If
 
         ' Writes one full path per line in queue order: deepest folders first, starting folder
         ' last.
@@ -283,6 +285,11 @@ Friend Class UtilDirectoryInfo
 
         Using sw As New StringWriter(_Culture)
 
+            ' As in UtilFileInfo, a missing folder is reported rather than thrown.
+            If _directorioExaminado Is Nothing Then
+                sw.WriteLine("¡¡¡PROBLEMA !!! Valor del Objeto [IO.DirectoryInfo]  es Nothing")
+                Return sw.ToString
+            End If
             sw.WriteLine(String.Format(_Culture, "Tipo .....: {0} ", "Directorio"))
             sw.WriteLine(String.Format(_Culture, "Disco ....: {0} ", _directorioExaminado.Root))
             sw.WriteLine(String.Format(_Culture, "Ubicacion : {0} ", DirectorioExaminado.FullName))
@@ -298,10 +305,10 @@ Friend Class UtilDirectoryInfo
 
             sw.WriteLine(" ---Fechas interesantes ---- ")
             ' The "u" pattern is yyyy-MM-dd HH:mm:ssZ, exactly 20 characters. It converts
-            ' nothing, so these local times carry a Z suffix.
-            sw.WriteLine("Creación:        {0,20}  ", _directorioExaminado.CreationTime.ToString("u", _Culture))
-            sw.WriteLine("Último acceso:   {0,20}  ", _directorioExaminado.LastAccessTime.ToString("u", _Culture))
-            sw.WriteLine("Última escritura {0,20}  ", _directorioExaminado.LastWriteTime.ToString("u", _Culture))
+            ' nothing, so the UTC times are written.
+            sw.WriteLine("Creación:        {0,20}  ", _directorioExaminado.CreationTimeUtc.ToString("u", _Culture))
+            sw.WriteLine("Último acceso:   {0,20}  ", _directorioExaminado.LastAccessTimeUtc.ToString("u", _Culture))
+            sw.WriteLine("Última escritura {0,20}  ", _directorioExaminado.LastWriteTimeUtc.ToString("u", _Culture))
 
 
             sw.Flush()

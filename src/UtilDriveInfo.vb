@@ -189,9 +189,9 @@ Public Class UtilDriveInfo
             Return String.Format(System.Globalization.CultureInfo.CurrentCulture, "Tiempo (estimado) de duración del porceso: < {0,1:0} seg.", tiempo.Seconds)
         Else
 
-            ' Days is not printed, so a 25 h estimate shows as 01:00:00.
+            ' The hours are the whole hours of the span, so a 25 h estimate shows as 25:00:00.
             Return String.Format(System.Globalization.CultureInfo.CurrentCulture, "Tiempo (estimado) de duración del porceso: {0,2:00}:{1,2:00}:{2,2:00}",
-                                 tiempo.Hours, tiempo.Minutes, tiempo.Seconds)
+                                 Math.Truncate(tiempo.TotalHours), tiempo.Minutes, tiempo.Seconds)
 
         End If
 

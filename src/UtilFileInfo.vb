@@ -75,6 +75,9 @@ Public Class UtilFileInfo
 
             If objFileInfo Is Nothing Then
                 sw.WriteLine("¡¡¡PROBLEMA !!! Valor del Objeto [IO.FileInfo]  es Nothing")
+            ElseIf Not objFileInfo.Exists Then
+                ' A missing file has no length to read, so the report says so instead.
+                sw.WriteLine("¡¡¡PROBLEMA !!! El fichero [{0}] no existe en el disco", objFileInfo.FullName)
             Else
                 '(2) Si [objFileInfo] es Nulo o existe el instante de ejecución
                 sw.WriteLine("Tipo .....: {0} ", "Fichero")
@@ -87,10 +90,10 @@ Public Class UtilFileInfo
                 sw.WriteLine(String.Format(_Culture, "Tamaño ...: {0} Mb  [{1} Bytes] ", Math.Round(_tamaño / (1024 * 1024), 2).ToString("N", _Culture), _tamaño.ToString("N0", _Culture)))
 
                 sw.WriteLine(" ---Fechas interesantes ---- ")
-                ' The "u" pattern converts nothing, so these local times carry a Z suffix.
-                sw.WriteLine("Creación:        {0,20}  ", objFileInfo.CreationTime.ToString("u", _Culture))
-                sw.WriteLine("Último acceso:   {0,20}  ", objFileInfo.LastAccessTime.ToString("u", _Culture))
-                sw.WriteLine("Última escritura {0,20}  ", objFileInfo.LastWriteTime.ToString("u", _Culture))
+                ' The "u" pattern converts nothing and appends Z, so the UTC times are written.
+                sw.WriteLine("Creación:        {0,20}  ", objFileInfo.CreationTimeUtc.ToString("u", _Culture))
+                sw.WriteLine("Último acceso:   {0,20}  ", objFileInfo.LastAccessTimeUtc.ToString("u", _Culture))
+                sw.WriteLine("Última escritura {0,20}  ", objFileInfo.LastWriteTimeUtc.ToString("u", _Culture))
 
             End If
 

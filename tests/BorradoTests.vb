@@ -105,6 +105,17 @@ Public Class BorradoTests
     End Sub
 
     <Fact>
+    Public Sub UnHiloDeBorradoYaNoEstaOcupadoCuandoTermina()
+        Dim ruta As String = CrearFichero("hilo.txt", 100)
+        Using hilo As New HiloBorradoSeguroUnFichero(New FileInfo(ruta), SistemasDeBorrado.Zero_Write)
+            hilo.HacerElTrabajoSincrono()
+
+            Assert.False(hilo.IsBusy)
+            Assert.False(File.Exists(ruta))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LosPasosPreviosQuitanSoloLecturaYLlevanElFicheroABloquesDe4K()
         Dim ruta As String = CrearFichero("solo_lectura.txt", 5000)
         File.SetAttributes(ruta, FileAttributes.ReadOnly)

@@ -92,6 +92,25 @@ Public Class FormMainTests
         End Using
         Assert.Equal(SistemasDeBorrado.Peter_Gutmann, escoge.ZSistemaBorrado)
 
+        Using New Dialogos(
+            Sub(d)
+                Dim tabla = DirectCast(d, FormUCEscogeSistemaBorradoDataTableDialog)
+                ' The user moves to the AFSSI row with the arrow keys and presses Aceptar.
+                Dim fila = tabla.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("sistema_borrado").Value.ToString() = "AFSSI_5020")
+                tabla.DataGridView1.CurrentCell = fila.Cells("nombre")
+                tabla.OK_Button.PerformClick()
+            End Sub)
+            escoge.ButtonExaminar.PerformClick()
+        End Using
+        Assert.Equal(SistemasDeBorrado.AFSSI_5020, escoge.ZSistemaBorrado)
+
+        ' A method set before the table is shown is the one it opens on.
+        Using tabla As New FormUCEscogeSistemaBorradoDataTableDialog()
+            tabla.ZSistemaBorrado = SistemasDeBorrado.NATO_Standard
+            tabla.Show()
+            Assert.Equal(SistemasDeBorrado.NATO_Standard, tabla.ZSistemaBorrado)
+        End Using
+
         DirectCast(escoge.Controls.Find("ButtonValorPorDefecto", True).Single(), Button).PerformClick()
         Assert.Equal(SistemasDeBorrado.DoD_5220_22_M, escoge.ZSistemaBorrado)
     End Sub

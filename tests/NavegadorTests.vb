@@ -68,6 +68,10 @@ Public Class NavegadorTests
 
             dialogo.ZTextoSeleccionado = Path.Combine(_carpeta, "no_esta.txt")
             Assert.EndsWith("no existe en el disco", dialogo.ZTextoSeleccionado)
+
+            ' "a/../z" is the folder z, which the tree has no ".." node to reach: it is not
+            ' taken for the folder a.
+            Assert.Throws(Of InvalidOperationException)(Sub() dialogo.ZTextoSeleccionado = Path.Combine(_carpeta, "a", "..", "z"))
         End Using
     End Sub
 

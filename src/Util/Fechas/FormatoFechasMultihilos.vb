@@ -31,7 +31,7 @@ Public NotInheritable Class FormatoFechasMultihilos
                 If tiempo.TotalSeconds < 9 Then
                     Return String.Format(System.Globalization.CultureInfo.CurrentCulture, "< {0,1:0} seg.", tiempo.Seconds)
                 End If
-                Return String.Format(System.Globalization.CultureInfo.CurrentCulture, "{0,2:00}:{1,2:00}:{2,2:00}", tiempo.Hours, tiempo.Minutes, tiempo.Seconds)
+                Return String.Format(System.Globalization.CultureInfo.CurrentCulture, "{0,2:00}:{1,2:00}:{2,2:00}", Math.Truncate(tiempo.TotalHours), tiempo.Minutes, tiempo.Seconds)
             End SyncLock
         Catch ex As Exception
             Throw

@@ -90,6 +90,8 @@ Public Class Iso8601Intervalo
         _hasFinalizacion = copy._hasFinalizacion
         _fechaStartProceso = copy._fechaStartProceso
         _hasInicio = copy._hasInicio
+        _isFechaInicioUtc = copy._isFechaInicioUtc
+        _isFechaFinalizacionUtc = copy._isFechaFinalizacionUtc
         _readOnly = copy._readOnly
     End Sub
     Private _fechaStartProceso As DateTime = DateTime.UtcNow
@@ -331,7 +333,7 @@ Public Class Iso8601Intervalo
 
             End If
 
-            If horas > 0 And dias > 0 Then
+            If horas > 0 Then
                 If horas < 2 Then
                     tw.Write(String.Format(cultureInfo, "{0} hora ", horas))
                 Else

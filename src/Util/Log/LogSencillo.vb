@@ -164,8 +164,11 @@ Public Class LogSencillo
     ''' No LogChanged is raised, so listeners do not see the clear.
     ''' </summary>
     Public Sub LogClear()
-        Me._SB.Clear()
-        Me._SB.AppendLine()
+        ' Under the same lock as the writes, so a write from another thread never meets it halfway.
+        SyncLock _appendBloqueadaLook
+            Me._SB.Clear()
+            Me._SB.AppendLine()
+        End SyncLock
     End Sub
 
 #End Region

@@ -21,7 +21,7 @@ Namespace Util.Numeros
             If (valorParcial < 1 Or valorCienPorCien < 1) Then
                 Return 0
             Else
-                Dim x As Double = (CType((valorParcial * 100), Double) / CType(valorCienPorCien, Double))
+                Dim x As Double = (CType(valorParcial, Double) * 100 / CType(valorCienPorCien, Double))
                 ' Convert.ToInt32 rounds to the nearest integer, with ties going to even. For
                 ' example, 1 of 3 gives 33, 2 of 3 gives 67, and 1 of 8 (12.5) gives 12.
                 resultado = Convert.ToInt32(x)

@@ -269,6 +269,8 @@ Friend NotInheritable Class LanzarLink
             If Directory.Exists(dirTemp) = False Then
                 Directory.CreateDirectory(dirTemp)
             End If
+            ' Only the name is wanted; the empty .tmp file that made it is removed.
+            File.Delete(ficheroTemp)
 
             '[BLOCK 2]
             ficheroTempSinExt = ficheroTempSinExt + ".html"
@@ -281,13 +283,13 @@ Friend NotInheritable Class LanzarLink
             ChiveroWriter.WriteLine("</head>")
             ChiveroWriter.WriteLine("<body>")
 
-            ' The text is written without HTML encoding. The <pre> block keeps spaces and line
-            ' breaks, but "<" and "&" in the text are read as markup.
+            ' The text is HTML encoded, so "<" and "&" in it are shown and not read as markup. The
+            ' <pre> block keeps spaces and line breaks.
             ChiveroWriter.WriteLine("<pre>")
             If IsNothing(unTexto) Then
                 ChiveroWriter.WriteLine("Texto con valor Nothing")
             Else
-                ChiveroWriter.WriteLine(unTexto)
+                ChiveroWriter.WriteLine(System.Net.WebUtility.HtmlEncode(unTexto))
             End If
             ChiveroWriter.WriteLine("</pre>")
 

@@ -133,7 +133,9 @@ Namespace Util.Data.Common
                         .AutoGenerateColumns = True
 
                         ' Columns generated for a previous source are removed so they do not sit
-                        ' beside the new ones.
+                        ' beside the new ones. The source is let go first, so binding the same
+                        ' data set again generates them anew.
+                        .DataSource = Nothing
                         .Columns.Clear()
                         .VirtualMode = False
 
@@ -206,6 +208,7 @@ Namespace Util.Data.Common
 
                         .AutoGenerateColumns = True
 
+                        .DataSource = Nothing
                         .Columns.Clear()
                         .VirtualMode = False
 
