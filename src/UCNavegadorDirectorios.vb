@@ -102,11 +102,6 @@ Public Class UCNavegadorDirectorios
             Me.TreeViewCarpetas.BeginUpdate()
             Dim dir As String = RutaDelNodo(tn)
             If String.IsNullOrEmpty(dir) Then Return
-            ' Root nodes have FullPath "C:". Without the trailing separator, "C:" would mean the
-            ' current directory of that drive rather than its root.
-            If dir.Length = 2 AndAlso dir.EndsWith(":", StringComparison.OrdinalIgnoreCase) Then
-                dir += System.IO.Path.DirectorySeparatorChar
-            End If
             Dim di As New DirectoryInfo(dir)
             ' A drive that is not ready, or a folder that has vanished, just gets no children and
             ' no message.
@@ -141,9 +136,6 @@ Public Class UCNavegadorDirectorios
             Me.ListBoxFicheros.BeginUpdate()
             Me.ListBoxFicheros.Items.Clear()
             Dim rutaCarpeta As String = RutaDelNodo(tn)
-            ' As in AddNivelDirectorios, a root node "C:" gets its separator, or it would mean the
-            ' current directory of that drive.
-            If rutaCarpeta.Length = 2 AndAlso rutaCarpeta.EndsWith(":", StringComparison.OrdinalIgnoreCase) Then rutaCarpeta += Path.DirectorySeparatorChar
             Dim infoDrive As New DriveInfo(Path.GetPathRoot(rutaCarpeta))
             If Not infoDrive.IsReady Then
                 ' This setter also clears _carpeta, so later clicks and file picks stop reporting
@@ -171,12 +163,18 @@ Public Class UCNavegadorDirectorios
     End Sub
 
     ''' <summary>
-    ''' The tree joins node texts with its separator, so below the root "/" a FullPath starts with
-    ''' "//", which Mono takes for a network path.
+    ''' The folder of a node. The tree joins node texts with its separator, so below the root "/" a
+    ''' FullPath starts with "//", which Mono takes for a network path.
     ''' </summary>
     Private Shared Function RutaDelNodo(ByVal tn As TreeNode) As String
-        If tn.FullPath.StartsWith("//", StringComparison.Ordinal) Then Return tn.FullPath.Substring(1)
-        Return tn.FullPath
+        Dim dir As String = tn.FullPath
+        If dir.StartsWith("//", StringComparison.Ordinal) Then Return dir.Substring(1)
+        ' Root nodes have FullPath "C:". Without the trailing separator, "C:" would mean the
+        ' current directory of that drive rather than its root.
+        If dir.Length = 2 AndAlso dir.EndsWith(":", StringComparison.OrdinalIgnoreCase) Then
+            dir += System.IO.Path.DirectorySeparatorChar
+        End If
+        Return dir
     End Function
 
     Private Sub TreeViewCarpetas_BeforeSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeViewCarpetas.BeforeSelect
