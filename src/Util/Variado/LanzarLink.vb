@@ -31,10 +31,9 @@ Friend NotInheritable Class LanzarLink
     Public Shared Sub DobleClick(ByVal RecursoALanzar As String)
         ' A null or empty resource does nothing: no message, no log entry and no exception.
         If (Not (String.IsNullOrEmpty(RecursoALanzar))) Then
-            ' This check runs for every resource, including local files and mail links. With no
-            ' network available the user gets the warning and nothing is launched, even for a
-            ' local page.
-            If My.Computer.Network.IsAvailable = False Then
+            ' A local file needs no network. Any other resource, a page or a mail link, gets the
+            ' warning and is not launched when no network is available.
+            If My.Computer.Network.IsAvailable = False AndAlso Not File.Exists(RecursoALanzar) Then
                 MessageBox.Show("No he podido cargar la página", "Problema - No hay conexión con Internet", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                 Return
             End If
@@ -304,8 +303,7 @@ Friend NotInheritable Class LanzarLink
             ChiveroWriter.Dispose()
             ChiveroWriter = Nothing
 
-            ' This goes through DobleClick, so the network check applies and the page is not
-            ' opened when no network is available.
+            ' This goes through DobleClick, which opens a local page with or without a network.
             Call DobleClick(ficheroTemp)
 
             '[BLOCK 5]
@@ -345,7 +343,7 @@ Friend NotInheritable Class LanzarLink
     End Sub
 
     ''' <summary>
-    ''' Lanza el navegador por defecto de V.I. Http://www.about.blank
+    ''' Lanza el navegador por defecto de V.I. about:blank
     ''' </summary>
     ''' <remarks></remarks>
     Public Shared Sub LanzarNavegadorPorDefecto()
@@ -355,7 +353,7 @@ Friend NotInheritable Class LanzarLink
 
             Using proceso As New Process()
                 With proceso
-                    .StartInfo.FileName = "http://www.about.blank"
+                    .StartInfo.FileName = "about:blank"
                     .StartInfo.UseShellExecute = True
                     .StartInfo.CreateNoWindow = True
                     .Start()
@@ -366,7 +364,7 @@ Friend NotInheritable Class LanzarLink
                 sw.WriteLine("ERROR EN: >" & MethodBase.GetCurrentMethod().Module.Name & ">" & MethodBase.GetCurrentMethod().DeclaringType.Name & ">" & MethodBase.GetCurrentMethod().Name)
                 sw.WriteLine("FECHA (UTC)  : " & DateTime.Now.ToUniversalTime.ToString(CultureInfo.CurrentCulture))
                 sw.WriteLine("DESCRIPCION  : ")
-                sw.WriteLine("Problemas al cargar la página http://www.about.blank")
+                sw.WriteLine("Problemas al cargar la página about:blank")
                 sw.WriteLine("MENSAJE DEL SISTEMA : ")
                 sw.WriteLine(ex.Message)
                 sw.Flush()
