@@ -341,13 +341,10 @@ Public MustInherit Class StrategyConcretaBase
     ''' <returns>Un Long.</returns>
     ''' <remarks>Sólo controla posible excepción de tipo: StrategyException</remarks>
     Public Shared Function PasosPreviosEscrituraArray(ByRef objetoFileInfo As FileInfo, sistemaDeBorradoUsado As SistemasDeBorrado) As Long
-        Dim strMensajeExcepcion As String
-        Dim objExcepcion As Exception
 
         Dim lngLongitudFichero As Long
         Dim lngvecesQueSeEscribeElArray As Long
         Dim lngAmpliacionBytesFichero As Long
-        Dim FS As FileStream
 
         ' With no FileInfo the result is the same -99 value used as the "not computed" marker,
         ' and the loop that writes the blocks then runs zero times.
@@ -403,23 +400,23 @@ Public MustInherit Class StrategyConcretaBase
                     Case Is > lngLongitudFichero
                         ' aumento el fichero para que tenga un tamaño multiplo de 4K
                         ' nos aseguramos que el fichero tiene un tamaño multiplo de 4K
-                        Dim FS2024 As System.IO.FileStream = Nothing
+                        Dim FS As System.IO.FileStream = Nothing
                         Try
-                            FS2024 = New System.IO.FileStream(objetoFileInfo.FullName, FileMode.Append, FileAccess.Write, FileShare.None)
+                            FS = New System.IO.FileStream(objetoFileInfo.FullName, FileMode.Append, FileAccess.Write, FileShare.None)
                             ' This branch only runs when the target is larger than the current
                             ' length, so the Append stream only ever grows the file up to the
                             ' next 4096 multiple.
-                            FS2024.SetLength(lngAmpliacionBytesFichero)
-                            FS2024.Flush()
-                        Catch exIO2024 As System.IO.IOException
+                            FS.SetLength(lngAmpliacionBytesFichero)
+                            FS.Flush()
+                        Catch ioEx As System.IO.IOException
                             Throw New StrategyIOException(StrategyException.ComponerMensajeError(objetoFileInfo,
                                                            sistemaDeBorradoUsado,
                                                            System.Reflection.MethodBase.GetCurrentMethod().Module.Name,
                                                            System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name,
                                                            System.Reflection.MethodBase.GetCurrentMethod().Name,
-                                                           exIO2024.Message,
-                                                           exIO2024.ToString),
-                                                           exIO2024)
+                                                           ioEx.Message,
+                                                           ioEx.ToString),
+                                                           ioEx)
                         Catch ex As Exception
                             Throw New StrategyException(StrategyException.ComponerMensajeError(objetoFileInfo,
                                                            sistemaDeBorradoUsado,
@@ -430,13 +427,13 @@ Public MustInherit Class StrategyConcretaBase
                                                            ex.ToString),
                                                            ex)
                         Finally
-                            If FS2024 IsNot Nothing Then
+                            If FS IsNot Nothing Then
                                 ' The padding stream was opened with FileShare.None. It is
                                 ' closed here, on success or failure, so the later Refresh and
                                 ' the write and verify streams can open the file.
-                                FS2024.Close()
-                                FS2024.Dispose()
-                                FS2024 = Nothing
+                                FS.Close()
+                                FS.Dispose()
+                                FS = Nothing
                             End If
                         End Try
 
@@ -474,8 +471,6 @@ Public MustInherit Class StrategyConcretaBase
     ''' </summary>
     ''' <remarks>Sólo controla posible excepción de tipo: StrategyException</remarks>
     Protected Sub PasosPreviosEscrituraArray()
-        Dim strMensajeExcepcion As String
-        Dim objExcepcion As Exception
         Dim lngvecesQueSeEscribeElArray As Long = 0
 
         Try
@@ -498,7 +493,6 @@ Public MustInherit Class StrategyConcretaBase
     ''' <returns>Un Boolean que indida si se han escrito los datos en el fichero</returns>
     ''' <remarks>Controla ecepciones IOException y Exception</remarks>
     Protected Function EscribeUnArrayEnFichero(ByVal byteArray As Byte()) As Boolean
-        Dim intVuelta As Integer
         Dim strMensajeExcepcion As String
         Dim objExcepcion As Exception
         Dim objExcepcionIO As IOException
@@ -838,32 +832,32 @@ Public MustInherit Class StrategyConcretaBase
                 ' 4096 is even, so the two-byte pattern repeats exactly 2048 times with no
                 ' partial repeat.
                 Case 2
-                    Dim index2024 = 0
-                    Do While (index2024 <= _CUATO_KB - 2)
-                        ByteArray4k(index2024) = list(0)
-                        ByteArray4k(index2024 + 1) = list(1)
-                        index2024 += 2
+                    Dim index = 0
+                    Do While (index <= _CUATO_KB - 2)
+                        ByteArray4k(index) = list(0)
+                        ByteArray4k(index + 1) = list(1)
+                        index += 2
                     Loop
                 ' 4096 is not a multiple of 3, so the pattern is laid byte by byte and the last
                 ' byte of the block takes its first value.
                 Case 3
-                    Dim index2024 = 0
-                    Do While (index2024 <= _CUATO_KB - 1)
-                        ByteArray4k(index2024) = list(index2024 Mod 3)
+                    Dim index = 0
+                    Do While (index <= _CUATO_KB - 1)
+                        ByteArray4k(index) = list(index Mod 3)
 
-                        index2024 += 1
+                        index += 1
                     Loop
                 ' 4096 is a multiple of 4, so the four-byte pattern repeats 1024 times and the
                 ' last write starts at index 4092.
                 Case 4
-                    Dim index2024 = 0
-                    Do While (index2024 <= _CUATO_KB - 4)
-                        ByteArray4k(index2024) = list(0)
-                        ByteArray4k(index2024 + 1) = list(1)
-                        ByteArray4k(index2024 + 2) = list(2)
-                        ByteArray4k(index2024 + 3) = list(3)
+                    Dim index = 0
+                    Do While (index <= _CUATO_KB - 4)
+                        ByteArray4k(index) = list(0)
+                        ByteArray4k(index + 1) = list(1)
+                        ByteArray4k(index + 2) = list(2)
+                        ByteArray4k(index + 3) = list(3)
 
-                        index2024 += 4
+                        index += 4
                     Loop
                 ' Zero values or more than four values are rejected. A ParamArray call with no
                 ' arguments passes an empty array, not Nothing, so it ends up here, not in the
