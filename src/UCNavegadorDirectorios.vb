@@ -299,7 +299,7 @@ Public Class UCNavegadorDirectorios
             If unDirectorioOFichero.StartsWith(dirSep) Then directorios = New String() {dirSep}.Concat(directorios).ToArray()
             Dim infoDrive As New DriveInfo(Path.GetPathRoot(unDirectorioOFichero))
             If Not infoDrive.IsReady Then
-                Me.MensajeResultadoProblema = String.Format(CultureInfo.CurrentCulture, "La unidad [{0}] no esta disponible. El recurso [{1}] no esta accesible ", (CStr(directorios(0)) + dirSep), unDirectorioOFichero)
+                Me.MensajeResultadoProblema = String.Format(CultureInfo.CurrentCulture, "La unidad [{0}] no esta disponible. El recurso [{1}] no esta accesible ", directorios(0) + dirSep, unDirectorioOFichero)
                 Return
             End If
             Dim resultadoDirectoro As TipoRecursoE = GetTipoRecurso(unDirectorioOFichero)
@@ -339,16 +339,16 @@ Public Class UCNavegadorDirectorios
 
             ' Starting from "C:\", Path.Combine gives "C:\Datos", which equals the FullPath of the
             ' child node "Datos".
-            Dim rutineChK As String = directorios(0) + dirSep
+            Dim rutaAComprobar As String = directorios(0) + dirSep
             ' A file's name is the last segment and has no node of its own.
             For j As Integer = 1 To directorios.GetUpperBound(0) - If(resultadoDirectoro = TipoRecursoE.Archive, 1, 0)
-                rutineChK = Path.Combine(rutineChK, directorios(j))
+                rutaAComprobar = Path.Combine(rutaAComprobar, directorios(j))
                 enumerator = nuevoNivel.Nodes.GetEnumerator
                 ' Each level must find its own node; a level with no match leaves it False.
                 seEncuentraNivel = False
                 While enumerator.MoveNext
                     nuevoNivel = CType(enumerator.Current, TreeNode)
-                    If nuevoNivel.FullPath.Equals(rutineChK, StringComparison.CurrentCultureIgnoreCase) Then
+                    If nuevoNivel.FullPath.Equals(rutaAComprobar, StringComparison.CurrentCultureIgnoreCase) Then
                         seEncuentraNivel = True
                         ' Each matched level loads its own children before the loop descends into
                         ' them.

@@ -100,8 +100,7 @@ Namespace Util.Enumeraciones
             Try
                 ' The names come back in underlying-value order, the same order the position
                 ' searches use.
-                Dim elArrat As String() = [Enum].GetNames(unaEnumeracion.GetType())
-                Return elArrat
+                Return [Enum].GetNames(unaEnumeracion.GetType())
             Catch ex As Exception
                 Throw
             End Try

@@ -208,24 +208,24 @@ Friend NotInheritable Class LanzarLink
 
             '[BLOCK 4]
             'Write the String to the StreamWriter
-            Dim ChiveroWriter As StreamWriter = File.CreateText(ficheroTemp)
+            Dim ficheroWriter As StreamWriter = File.CreateText(ficheroTemp)
 
             ' A null text writes this placeholder; an empty string writes nothing and leaves an
             ' empty file.
             If IsNothing(unTexto) Then
-                ChiveroWriter.Write("Texto con valor Nothing")
+                ficheroWriter.Write("Texto con valor Nothing")
             Else
-                ChiveroWriter.Write(unTexto)
+                ficheroWriter.Write(unTexto)
             End If
 
             '[BLOCK 5]
             'Flush & Close the StreamWriter
-            ChiveroWriter.Flush()
+            ficheroWriter.Flush()
             ' The writer must be closed before Notepad opens the file and before the file is
             ' deleted.
-            ChiveroWriter.Close()
-            ChiveroWriter.Dispose()
-            ChiveroWriter = Nothing
+            ficheroWriter.Close()
+            ficheroWriter.Dispose()
+            ficheroWriter = Nothing
 
             ' The result of LanzarNotepad is ignored; this method returns True unless something
             ' throws.
@@ -275,33 +275,33 @@ Friend NotInheritable Class LanzarLink
             ficheroTempSinExt = ficheroTempSinExt + ".html"
             ficheroTemp = System.IO.Path.Combine(dirTemp, ficheroTempSinExt)
 
-            Dim ChiveroWriter As StreamWriter = File.CreateText(ficheroTemp)
-            ChiveroWriter.WriteLine("<html>")
-            ChiveroWriter.WriteLine("<head>")
-            ChiveroWriter.WriteLine("<title> Sin titulo (conocido) </title> ")
-            ChiveroWriter.WriteLine("</head>")
-            ChiveroWriter.WriteLine("<body>")
+            Dim ficheroWriter As StreamWriter = File.CreateText(ficheroTemp)
+            ficheroWriter.WriteLine("<html>")
+            ficheroWriter.WriteLine("<head>")
+            ficheroWriter.WriteLine("<title> Sin titulo (conocido) </title> ")
+            ficheroWriter.WriteLine("</head>")
+            ficheroWriter.WriteLine("<body>")
 
             ' The text is HTML encoded, so "<" and "&" in it are shown and not read as markup. The
             ' <pre> block keeps spaces and line breaks.
-            ChiveroWriter.WriteLine("<pre>")
+            ficheroWriter.WriteLine("<pre>")
             If IsNothing(unTexto) Then
-                ChiveroWriter.WriteLine("Texto con valor Nothing")
+                ficheroWriter.WriteLine("Texto con valor Nothing")
             Else
-                ChiveroWriter.WriteLine(System.Net.WebUtility.HtmlEncode(unTexto))
+                ficheroWriter.WriteLine(System.Net.WebUtility.HtmlEncode(unTexto))
             End If
-            ChiveroWriter.WriteLine("</pre>")
+            ficheroWriter.WriteLine("</pre>")
 
-            ChiveroWriter.WriteLine("</body>")
-            ChiveroWriter.WriteLine("</html>")
+            ficheroWriter.WriteLine("</body>")
+            ficheroWriter.WriteLine("</html>")
 
 
             '[BLOCK 4]
             'Flush & Close the StreamWriter
-            ChiveroWriter.Flush()
-            ChiveroWriter.Close()
-            ChiveroWriter.Dispose()
-            ChiveroWriter = Nothing
+            ficheroWriter.Flush()
+            ficheroWriter.Close()
+            ficheroWriter.Dispose()
+            ficheroWriter = Nothing
 
             ' This goes through DobleClick, which opens a local page with or without a network.
             Call DobleClick(ficheroTemp)
