@@ -5,7 +5,7 @@ Imports System.Threading
 Imports BorradoSeguro2024
 
 ''' <summary>
-''' Jobs 2, 3 and 4: the erase run as FormMain joins it (DatosFicheroCarpetaABorrar ->
+''' Erasing a file or a folder tree: the run as FormMain joins it (DatosFicheroCarpetaABorrar ->
 ''' DirectorGeneralBorrado, then its RunWorkerCompleted) and the 12 methods.
 ''' </summary>
 Public Class BorradoTests

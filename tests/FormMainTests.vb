@@ -1,7 +1,7 @@
 Imports BorradoSeguro2024
 
 ''' <summary>
-''' Jobs run from the main window: the checks before Borrar, the confirmation dialog and the
+''' What runs from the main window: the checks before Borrar, the confirmation dialog and the
 ''' method picker.
 ''' </summary>
 Public Class FormMainTests

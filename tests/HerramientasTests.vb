@@ -2,7 +2,7 @@ Imports System.Threading
 Imports BorradoSeguro2024
 
 ''' <summary>
-''' Jobs 8 to 11 from the main window's menus: Ver log, the programs of Herramientas, Siempre
+''' The main window's menus: Ver log, the programs of Herramientas, Siempre
 ''' visible and Salir, Ayuda, and the settings kept between runs.
 ''' </summary>
 Public Class HerramientasTests

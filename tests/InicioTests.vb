@@ -3,7 +3,7 @@ Imports BorradoSeguro2024
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Job 1: the main window as My.MyApplication creates it (My.Forms.FormMain).
+''' The start: the main window as My.MyApplication creates it (My.Forms.FormMain).
 ''' </summary>
 Public Class InicioTests
 

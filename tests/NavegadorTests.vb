@@ -1,7 +1,7 @@
 Imports BorradoSeguro2024
 
 ''' <summary>
-''' Job 6: Examinar opens FormNavegadorDirectoriosDialog with UCNavegadorDirectorios.
+''' Examinar opens FormNavegadorDirectoriosDialog with UCNavegadorDirectorios.
 ''' </summary>
 Public Class NavegadorTests
     Implements IDisposable
