@@ -341,7 +341,6 @@ Public MustInherit Class StrategyConcretaBase
     ''' <returns>Un Long.</returns>
     ''' <remarks>Sólo controla posible excepción de tipo: StrategyException</remarks>
     Public Shared Function PasosPreviosEscrituraArray(ByRef objetoFileInfo As FileInfo, sistemaDeBorradoUsado As SistemasDeBorrado) As Long
-
         Dim lngLongitudFichero As Long
         Dim lngvecesQueSeEscribeElArray As Long
         Dim lngAmpliacionBytesFichero As Long
